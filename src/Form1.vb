@@ -5,3 +5,9 @@ Imports System.Net.Sockets
 ''' Callback signature that carries one status string to the user interface.
 ''' </summary>
 Public Delegate Sub DisplayInvoker(ByVal Text As String)
+
+Public Class Form1
+    Public tageBisher As String = ""
+    Public sprache As String = "german"
+    Public pfad_ini As String = "port_weiterleitung.ini"
+End Class
