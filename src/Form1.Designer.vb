@@ -275,12 +275,14 @@ Partial Class Form1
         '
         'pb_german
         '
+        Me.pb_german.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.pb_german.Location = New System.Drawing.Point(404, 8)
         Me.pb_german.Name = "pb_german"
         Me.pb_german.Size = New System.Drawing.Size(24, 16)
         '
         'pb_english
         '
+        Me.pb_english.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.pb_english.Location = New System.Drawing.Point(436, 8)
         Me.pb_english.Name = "pb_english"
         Me.pb_english.Size = New System.Drawing.Size(24, 16)
