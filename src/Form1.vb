@@ -11,6 +11,7 @@ Public Class Form1
     Public sprache As String = "german"
     Public pfad_ini As String = "port_weiterleitung.ini"
     Public boxWerte As New SortedList
+    Private WithEvents server2 As class_server2
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Using la As New class_listbox_anpassen(boxWerte)
@@ -22,6 +23,24 @@ Public Class Form1
         setzeSprache(sprache)
         If RadioButton1.Checked Then Me.WindowState = FormWindowState.Minimized
         checkIP.Enabled = True
+        If TextBox3.Text <> "" Then
+            Dim werte As New class_werte_connect(TextBox2.Text, TextBox3.Text, TextBox4.Text, TextBox5.Text)
+            Using cc As New class_check_connect
+                If cc.class_checkConnet(werte.fremdIP, werte.fremdPORT) Then
+                    zeigeStatus("Ausgang " & werte.fremdIP & ":" & werte.fremdPORT & " antwortet")
+                Else
+                    zeigeStatus("Ausgang " & werte.fremdIP & ":" & werte.fremdPORT & " antwortet nicht")
+                End If
+            End Using
+            server2 = New class_server2(werte)
+            Dim t As New System.Threading.Thread(AddressOf server2.server)
+            t.IsBackground = True
+            t.Start()
+        End If
+    End Sub
+
+    Private Sub server2_anz(ByVal sender As Object, ByVal e As class_MeineArgs) Handles server2.anz
+        Me.Invoke(New DisplayInvoker(AddressOf zeigeStatus), e.meldung)
     End Sub
 
     ''' <summary>

@@ -14,7 +14,6 @@ Public Class class_check_connect
 
         If logonServer.Connected Then
             class_checkConnet = True
-            logonServer.Close()
         End If
     End Function
 
@@ -37,6 +36,7 @@ Public Class class_check_connect
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                logonServer.Close()
             End If
 
         End If

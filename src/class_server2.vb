@@ -6,12 +6,18 @@ Imports System.IO
 
 
 ''' <summary>
-''' Runs a blocking listener on a fixed address and port and reports progress through anz. server()
+''' Runs a blocking listener on the Eingang address and port of class_werte_connect, passes what
+''' arrives on to the Ausgang port through class_client and reports progress through anz. server()
 ''' does not return until a SocketException leaves the loop.
 ''' </summary>
 Public Class class_server2
     Public Event anz(ByVal sender As Object, ByVal e As class_MeineArgs)
     Dim demoThread As System.Threading.Thread
+    Dim werte As class_werte_connect
+
+    Sub New(ByVal werteI As class_werte_connect)
+        werte = werteI
+    End Sub
 
 
     Sub server()
@@ -19,9 +25,9 @@ Public Class class_server2
         Try
             ' Set the listener on the local IP address 
             ' and specify the port.
-            Dim Port As Int32 = 9400
-            Dim IP As String = "192.168.0.10"
-            Dim localAddr As IPAddress = IPAddress.Parse("192.168.0.10")
+            Dim Port As Int32 = werte.localPORT
+            Dim IP As String = werte.localIP
+            Dim localAddr As IPAddress = IPAddress.Parse(IP)
             Server = New TcpListener(localAddr, Port)
             Server.Start()
 
@@ -57,9 +63,11 @@ Public Class class_server2
                 While (i <> 0)
                     ' Translate data bytes to a ASCII string.
                     data = System.Text.Encoding.ASCII.GetString(bytes, 0, i)
+                    RaiseEvent anz(Me, New class_MeineArgs(data))
 
                     Dim msg As Byte() = System.Text.Encoding.ASCII.GetBytes(data)
 
+                    demoThread = New System.Threading.Thread(Sub() weiterleiten(msg))
                     demoThread.Start()
 
                     i = stream.Read(bytes, 0, bytes.Length)
@@ -76,7 +84,19 @@ Public Class class_server2
         End Try
     End Sub
 
-   
+    ''' <summary>
+    ''' Gibt die empfangenen Bytes über class_client an den Ausgang weiter; ein Ausgang, der die
+    ''' Verbindung ablehnt, wird über anz gemeldet.
+    ''' </summary>
+    Private Sub weiterleiten(ByVal msg As Byte())
+        Try
+            Using cl As New class_client(werte.fremdPORT, msg, msg.Length)
+                cl.uebertrageWerte()
+            End Using
+        Catch ex As SocketException
+            RaiseEvent anz(Me, New class_MeineArgs("Ausgang: " & ex.Message))
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Stops at Anzahl bytes or at the first zero byte, whichever comes first. For example,

@@ -1,14 +1,14 @@
 Public Class class_werte_connect
 
-    Private _localIP As Integer
-    Private _localPORT As String
-    Private _fremdIP As Integer
-    Private _fremdPORT As String
+    Private _localIP As String
+    Private _localPORT As Integer
+    Private _fremdIP As String
+    Private _fremdPORT As Integer
 
 
     ''' <summary>
-    ''' The parameters are untyped and are converted on assignment. localIPI and fremdIPI must
-    ''' therefore convert to Integer.
+    ''' The parameters are untyped and are converted on assignment. localPORTI and fremdPORTI
+    ''' must therefore convert to Integer.
     ''' </summary>
     Public Sub New(ByVal localIPI, ByVal localPORTI, ByVal fremdIPI, ByVal fremdPORTI)
         _localIP = localIPI
@@ -36,11 +36,11 @@ Public Class class_werte_connect
         End Set
     End Property
 
-    Public Property fremdIP As Integer
+    Public Property fremdIP As String
         Get
             Return _fremdIP
         End Get
-        Set(ByVal value As Integer)
+        Set(ByVal value As String)
             _fremdIP = value
         End Set
     End Property
