@@ -13,14 +13,10 @@ Public Class WetterClient
     Dim ServerDaten(1024) As Byte
     Dim AnzahlDaten As Integer
     Dim ClientID As String = Guid.NewGuid.ToString
-    Dim url As String = ""
-    Dim port As Integer
     Dim T1 As System.Threading.Thread
 
     Public Sub New(ByVal TcI As TcpClient, ByVal lesenStarten As Boolean, ByVal urlI As String, ByVal portI As Integer)
         Tc = TcI
-        url = urlI
-        port = portI
         If lesenStarten Then
             T1 = New System.Threading.Thread(AddressOf lesen)
             T1.IsBackground = True
