@@ -26,11 +26,9 @@ Public Class Form1
         If TextBox3.Text <> "" Then
             Dim werte As New class_werte_connect(TextBox2.Text, TextBox3.Text, TextBox4.Text, TextBox5.Text)
             Using cc As New class_check_connect
-                If cc.class_checkConnet(werte.fremdIP, werte.fremdPORT) Then
-                    zeigeStatus("Ausgang " & werte.fremdIP & ":" & werte.fremdPORT & " antwortet")
-                Else
-                    zeigeStatus("Ausgang " & werte.fremdIP & ":" & werte.fremdPORT & " antwortet nicht")
-                End If
+                Dim antwort As String = " antwortet nicht"
+                If cc.class_checkConnet(werte.fremdIP, werte.fremdPORT) Then antwort = " antwortet"
+                zeigeStatus("Ausgang " & werte.fremdIP & ":" & werte.fremdPORT & antwort)
             End Using
             server2 = New class_server2(werte)
             Dim t As New System.Threading.Thread(AddressOf server2.server)

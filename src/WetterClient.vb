@@ -10,15 +10,12 @@ Public Class WetterClient
     Public Event TextErhalten(ByVal e As class_MeineArgs)
 
     Dim Tc As TcpClient
-    Dim ServerDaten(1024) As Byte
-    Dim AnzahlDaten As Integer
     Dim ClientID As String = Guid.NewGuid.ToString
-    Dim T1 As System.Threading.Thread
 
     Public Sub New(ByVal TcI As TcpClient, ByVal lesenStarten As Boolean, ByVal urlI As String, ByVal portI As Integer)
         Tc = TcI
         If lesenStarten Then
-            T1 = New System.Threading.Thread(AddressOf lesen)
+            Dim T1 As New System.Threading.Thread(AddressOf lesen)
             T1.IsBackground = True
             T1.Start()
         End If
@@ -31,6 +28,8 @@ Public Class WetterClient
     End Property
 
     Private Sub lesen()
+        Dim ServerDaten(1024) As Byte
+        Dim AnzahlDaten As Integer
         Try
             AnzahlDaten = Tc.GetStream.Read(ServerDaten, 0, ServerDaten.Length)
             While AnzahlDaten <> 0
