@@ -96,7 +96,9 @@ Public Class class_save_read
     End Function
     Public Function checkPerPASS(ByVal inputPfad As Object, ByVal inputPassKlartext As Object) As Boolean
         Dim passwort As String = leseIniK_Crypt(CStr(inputPfad))
-
+        If passwort.Trim = "" Then
+            Return False
+        End If
         If passwort.Trim = inputPassKlartext Then
             Return True
         End If

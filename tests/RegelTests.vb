@@ -14,8 +14,9 @@ Public Class RegelTests
             Assert.Equal("geheim", scr.leseIniK_Crypt(datei))
             Assert.True(scr.checkPerPASS(datei, "geheim"))
             Assert.False(scr.checkPerPASS(datei, "falsch"))
+            File.Delete(datei)
+            Assert.False(scr.checkPerPASS(datei, ""))
         End Using
-        File.Delete(datei)
     End Sub
 
     <Fact>
