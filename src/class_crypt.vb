@@ -47,15 +47,13 @@ Public Class class_crypt
 
         Dim decryptkey As String
         Dim intKey As Integer
-        Dim arrCurrChar As String()
         Try
             decryptkey = System.String.Empty
             intKey = System.Int32.Parse(str.Substring(str.LastIndexOf("\") + 1))
             str = str.Substring(0, str.LastIndexOf("\"))
-            arrCurrChar = str.Split(CChar("\"))
-
-            For Each currChar As Char In arrCurrChar
-                Dim intI As Integer = Asc(currChar)
+            ' Jedes verschlüsselte Zeichen steht vor einem "\" und kann selbst ein "\" sein.
+            For j As Integer = 0 To str.Length - 1 Step 2
+                Dim intI As Integer = Asc(str(j))
                 decryptkey += Chr(intI Xor intKey).ToString()
             Next
             Return decryptkey

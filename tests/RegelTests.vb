@@ -43,6 +43,7 @@ Public Class RegelTests
             Dim k As Integer = CInt(c.Substring(c.LastIndexOf("\") + 1))
             Assert.Equal(Chr(104 Xor k) & "\" & Chr(105 Xor k) & "\" & k, c)
             Assert.Equal("hi", cr.crypt_decrypt("decrypt", Chr(104 Xor 7) & "\" & Chr(105 Xor 7) & "\7", False))
+            Assert.Equal("a", cr.Decrypt("\\61"))
             Assert.Equal("", cr.Decrypt("ohne Trenner"))
         End Using
     End Sub
