@@ -8,7 +8,7 @@ Imports System.IO
 ''' <summary>
 ''' Runs a blocking listener on the Eingang address and port of class_werte_connect, passes what
 ''' arrives on to the Ausgang port through class_client and reports progress through anz. server()
-''' does not return until a SocketException leaves the loop.
+''' does not return until a SocketException leaves the loop or the Eingang IP is no IP address.
 ''' </summary>
 Public Class class_server2
     Public Event anz(ByVal sender As Object, ByVal e As class_MeineArgs)
@@ -79,8 +79,10 @@ Public Class class_server2
             End While
         Catch ex As SocketException
             MsgBox(ex.StackTrace)
+        Catch ex As FormatException
+            MsgBox(ex.Message)
         Finally
-            Server.Stop()
+            If Server IsNot Nothing Then Server.Stop()
         End Try
     End Sub
 
