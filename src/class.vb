@@ -3,16 +3,16 @@ Imports System.Text
 Public Class class_check_connect
     Implements IDisposable
 
-    Dim logonServer As TcpClient
+    Dim verbindung As TcpClient
     Function class_checkConnet(ByVal Iip, ByVal Iport) As Boolean
-        logonServer = New TcpClient()
+        verbindung = New TcpClient()
         Try
-            logonServer.Connect(Iip, Iport)
+            verbindung.Connect(Iip, Iport)
         Catch ex As Exception
             class_checkConnet = False   'nicht verbunden
         End Try
 
-        If logonServer.Connected Then
+        If verbindung.Connected Then
             class_checkConnet = True
         End If
     End Function
@@ -26,7 +26,7 @@ Public Class class_check_connect
 
     Sub Send(ByVal Text() As Byte)
         SyncLock Me
-            logonServer.GetStream.BeginWrite(Text, 0, Text.Length, Nothing, Nothing)
+            verbindung.GetStream.BeginWrite(Text, 0, Text.Length, Nothing, Nothing)
         End SyncLock
     End Sub
 #Region "IDisposable Support"
@@ -36,7 +36,7 @@ Public Class class_check_connect
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
-                logonServer.Close()
+                verbindung.Close()
             End If
 
         End If

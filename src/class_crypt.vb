@@ -8,10 +8,10 @@ Public Class class_crypt
     Implements IDisposable
     Private ThisPropertyValue As Integer
     Private disposed As Boolean = False
-    Function crypt_decrypt(ByVal check As String, ByVal Wort As String, ByVal check2 As Boolean)
-        If check = "crypt" Then
+    Function crypt_decrypt(ByVal modus As String, ByVal Wort As String, ByVal mitDatei As Boolean)
+        If modus = "crypt" Then
             Return Crypt(Wort)
-        ElseIf check = "decrypt" Then
+        ElseIf modus = "decrypt" Then
             Return Decrypt(Wort)
         End If
         Return ""
@@ -20,20 +20,20 @@ Public Class class_crypt
         If str.Length = 0 Then
             Return ""
         End If
-        Dim encryptkey As String
+        Dim encrypted As String
         Try
-            encryptkey = System.String.Empty
+            encrypted = System.String.Empty
             Dim charArr As Char() = str.ToCharArray()
             Dim rnd As System.Random = New System.Random()
             Dim ran As Integer = rnd.Next(0, 256)
             Dim i As Char
             For Each i In charArr
                 Dim intI As Integer = Asc(i)
-                encryptkey += Chr(intI Xor ran).ToString() + "\"
+                encrypted += Chr(intI Xor ran).ToString() + "\"
             Next i
-            encryptkey += ran.ToString()
+            encrypted += ran.ToString()
 
-            Return encryptkey
+            Return encrypted
 
         Catch
             Return ""
@@ -45,26 +45,26 @@ Public Class class_crypt
             Return ""
         End If
 
-        Dim decryptkey As String
+        Dim decrypted As String
         Dim intKey As Integer
         Try
-            decryptkey = System.String.Empty
+            decrypted = System.String.Empty
             intKey = System.Int32.Parse(str.Substring(str.LastIndexOf("\") + 1))
             str = str.Substring(0, str.LastIndexOf("\"))
             ' Jedes verschlüsselte Zeichen steht vor einem "\" und kann selbst ein "\" sein.
             For j As Integer = 0 To str.Length - 1 Step 2
                 Dim intI As Integer = Asc(str(j))
-                decryptkey += Chr(intI Xor intKey).ToString()
+                decrypted += Chr(intI Xor intKey).ToString()
             Next
-            Return decryptkey
+            Return decrypted
 
         Catch
             Return ""
         End Try
     End Function 'Decrypt
-    Function crypt_decrypt2(ByVal check As String, ByVal Wort As String, ByVal check2 As Boolean)
+    Function crypt_decrypt2(ByVal modus As String, ByVal Wort As String, ByVal mitDatei As Boolean)
 
-        If (Not check = "crypt" And Not check = "decrypt") Then
+        If (Not modus = "crypt" And Not modus = "decrypt") Then
             Return ""
         End If
         Try
@@ -75,13 +75,13 @@ Public Class class_crypt
             Dim ms As MemoryStream = New MemoryStream()
             Dim cs As CryptoStream = New CryptoStream(ms, ct, CryptoStreamMode.Write)
 
-            If (check = "crypt") Then
+            If (modus = "crypt") Then
 
                 Dim sw As StreamWriter = New StreamWriter(cs)
                 sw.WriteLine(Wort)
                 sw.Close()
                 Dim strZeichen As String = (System.Text.Encoding.Default.GetString(ms.ToArray()))
-                If (check2) Then
+                If (mitDatei) Then
                     Dim saves As StreamWriter = New StreamWriter("webcam_ge.ini")
                     saves.WriteLine(strZeichen)
                     saves.Close()
@@ -90,8 +90,8 @@ Public Class class_crypt
                 Return strZeichen
             End If
 
-            If (check = "decrypt") Then
-                If (check2) Then
+            If (modus = "decrypt") Then
+                If (mitDatei) Then
                     Dim read As StreamReader = New StreamReader("webcam_ge.ini")
                     Wort = read.ReadLine()
                     read.Close()
@@ -102,10 +102,10 @@ Public Class class_crypt
                 cs = New CryptoStream(ms, ctDec, CryptoStreamMode.Read)
 
                 Dim wrs As StreamReader = New StreamReader(cs)
-                Dim hallo As String = wrs.ReadLine()
+                Dim klartext As String = wrs.ReadLine()
                 wrs.Close()
                 ms = Nothing
-                Return hallo
+                Return klartext
             End If
 
         Catch

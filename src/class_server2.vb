@@ -12,7 +12,7 @@ Imports System.IO
 ''' </summary>
 Public Class class_server2
     Public Event anz(ByVal sender As Object, ByVal e As class_MeineArgs)
-    Dim demoThread As System.Threading.Thread
+    Dim weiterleitungThread As System.Threading.Thread
     Dim werte As class_werte_connect
 
     Sub New(ByVal werteI As class_werte_connect)
@@ -67,8 +67,8 @@ Public Class class_server2
 
                     Dim msg As Byte() = System.Text.Encoding.ASCII.GetBytes(data)
 
-                    demoThread = New System.Threading.Thread(Sub() weiterleiten(msg))
-                    demoThread.Start()
+                    weiterleitungThread = New System.Threading.Thread(Sub() weiterleiten(msg))
+                    weiterleitungThread.Start()
 
                     i = stream.Read(bytes, 0, bytes.Length)
                    
