@@ -18,10 +18,7 @@ Public Class class_check_connect
     End Function
 
     Sub vorSendung(ByVal inputText)
-        Dim zweiTeil() As [Byte]
-        zweiTeil = System.Text.Encoding.ASCII.GetBytes(inputText & vbCrLf)
-
-        Send(zweiTeil)
+        Send(System.Text.Encoding.ASCII.GetBytes(inputText & vbCrLf))
     End Sub
 
     Sub Send(ByVal Text() As Byte)

@@ -23,12 +23,10 @@ Public Class class_client
     Dim msg(1024) As Byte ' mein sendeeigenarray
     Dim msg_lang As Integer
     Public Sub New(ByVal portI As Integer, ByVal msgI() As Byte, ByVal msg_langI As Integer)
-        Dim adr As String
-        adr = "127.0.0.1"
         ' hier client erstellen mit adresse und port
 
         port = portI
-        Tc = New TcpClient(adr, port)
+        Tc = New TcpClient("127.0.0.1", port)
 
         ' mein byte array übertragen
         msg = msgI

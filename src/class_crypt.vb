@@ -29,7 +29,7 @@ Public Class class_crypt
             Dim i As Char
             For Each i In charArr
                 Dim intI As Integer = Asc(i)
-                encrypted += Chr(intI Xor ran).ToString() + "\"
+                encrypted += Chr(intI Xor ran) + "\"
             Next i
             encrypted += ran.ToString()
 
@@ -54,7 +54,7 @@ Public Class class_crypt
             ' Jedes verschlüsselte Zeichen steht vor einem "\" und kann selbst ein "\" sein.
             For j As Integer = 0 To str.Length - 1 Step 2
                 Dim intI As Integer = Asc(str(j))
-                decrypted += Chr(intI Xor intKey).ToString()
+                decrypted += Chr(intI Xor intKey)
             Next
             Return decrypted
 

@@ -14,12 +14,9 @@ Public Class class_listbox_anpassen
     ''' <param name="iLB"></param>
     ''' <remarks></remarks>
     Public Sub anpassen(ByVal iLB As ListBox)
-        Dim heightB As Integer = iLB.ItemHeight
-        Dim heightF As Integer = iLB.Height
-   
         Dim newHeight As Integer = CType(iLB.Height / iLB.ItemHeight, Integer)
 
-        iLB.Height = newHeight * heightB
+        iLB.Height = newHeight * iLB.ItemHeight
 
         anz = newHeight - 1
 

@@ -6,15 +6,13 @@ Public Class class_message_dialog
 
     Public Function frage_ja_nein(ByVal anfrage As String) As Integer
         If anfrage = "" Then Exit Function
-        Dim dlgresult As DialogResult = MessageBox.Show(anfrage, "", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        Return dlgresult
+        Return MessageBox.Show(anfrage, "", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
     End Function
     Public Function info(ByVal text As Object)
-        Dim dlgresult As DialogResult = MessageBox.Show(CStr(text), "", MessageBoxButtons.OK, MessageBoxIcon.Question)
-        Return dlgresult
+        Return MessageBox.Show(CStr(text), "", MessageBoxButtons.OK, MessageBoxIcon.Question)
     End Function
     Public Sub achtung(ByVal info As Object)
-        Dim dlgresult As DialogResult = MessageBox.Show(CStr(info), "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        MessageBox.Show(CStr(info), "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
     Private ThisPropertyValue As Integer
 

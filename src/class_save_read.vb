@@ -18,7 +18,7 @@ Public Class class_save_read
                 AddText(fs, crpt)
             End Using
         Catch ex As Exception
-            MsgBox("Fehler schreibe schreibeIniKomplett " & ex.StackTrace.ToString)
+            MsgBox("Fehler schreibe schreibeIniKomplett " & ex.StackTrace)
             Return False
         End Try
 
@@ -59,9 +59,8 @@ Public Class class_save_read
         Dim txt As String = ""
         Using fs As New FileStream(str, FileMode.Open)
             Using rd As New StreamReader(fs)
-                Dim bla As String = rd.ReadToEnd
                 Using cr As New class_crypt
-                    txt = cr.VernamCode(bla, vorgabe_password)
+                    txt = cr.VernamCode(rd.ReadToEnd, vorgabe_password)
                 End Using
             End Using
         End Using
@@ -77,9 +76,8 @@ Public Class class_save_read
         Dim txt As String = ""
         Using fs As New FileStream(nameIni, FileMode.Open)
             Using rd As New StreamReader(fs)
-                Dim bla As String = rd.ReadToEnd
                 Using cr As New class_crypt
-                    txt = cr.VernamCode(bla, vorgabe_password)
+                    txt = cr.VernamCode(rd.ReadToEnd, vorgabe_password)
                 End Using
             End Using
         End Using
@@ -111,7 +109,7 @@ Public Class class_save_read
         End If
         Dim str As String = zeitStempel & passwort
         'gibt MD5 verschlüsselten String
-        If StringToHash(str).ToString.ToLower = inputPassMD5 Then
+        If StringToHash(str).ToLower = inputPassMD5 Then
             Return True
         End If
         Return False

@@ -137,7 +137,7 @@ Public Class class_schrift_sprachen
 
             End If
         Catch ex As Exception
-            MsgBox(ex.StackTrace.ToString)
+            MsgBox(ex.StackTrace)
         End Try
     End Sub
     Private Sub beschrDGV(ByVal dg As DataGridView, ByVal listeHeader As SortedList, ByVal listeButton As SortedList)
